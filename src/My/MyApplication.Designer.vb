@@ -5,5 +5,10 @@ Namespace My
 
     Partial Friend Class MyApplication
 
+        <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
+        Protected Overrides Sub OnCreateMainForm()
+            Me.MainForm = Global.BalanceTable.BalanceTable
+        End Sub
+
     End Class
 End Namespace
