@@ -655,7 +655,7 @@ Public Class BalanceTable
 
         ' The sentinel is compared exactly as written, so its text must match what virsioncheck
         ' returns.
-        If vstr(0).Equals("NOT INSTRALL") Then
+        If vstr(0).Equals("NOT INSTALL") Then
             'dotnetフレームワークがインストールされていない場合
             UsableFLG = False
         Else

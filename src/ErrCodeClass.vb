@@ -29,9 +29,16 @@ Public Class ErrCodeClass
         Errtable.Add("E02", "Iniファイル読込時に異常が発生しました")
         Errtable.Add("E03", "Iniファイル保存時に異常が発生しました")
 
+        Errtable.Add("E04", "ホール情報の取得時に異常が発生しました")
+
+        Errtable.Add("E08", "BalanceTableはすでに起動しています")
+        Errtable.Add("E09", "使用可能な.NET Frameworkがインストールされていません")
+
         Errtable.Add("E10", "選択されていません")
 
         Errtable.Add("E11", "SQL実行時に異常が発生しました")
+
+        Errtable.Add("E15", "実行ファイルの作成日時が取得できませんでした")
 
         Errtable.Add("W01", "Iniファイルが存在しません")
 

@@ -76,13 +76,23 @@ Public MustInherit Class ProgramTest
         Return Path.Combine(Application.StartupPath, name)
     End Function
 
-    ' Opens the main window as My.Application does: its default instance, shown.
+    ' Opens the main window as My.Application does: its default instance, shown. The error table
+    ' is emptied first, as in a new process, since each start registers its codes again.
     Friend Function OpenMain() As Global.BalanceTable.BalanceTable
+        ErrorTable.Clear()
         Dim main As Global.BalanceTable.BalanceTable = Global.BalanceTable.My.MyProject.Forms.BalanceTable
         main.Show()
         Application.DoEvents()
         Return main
     End Function
+
+    Private Class ErrorTable
+        Inherits Global.BalanceTable.ErrCodeClass
+
+        Friend Shared Sub Clear()
+            Errtable.Clear()
+        End Sub
+    End Class
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
