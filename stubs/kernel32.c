@@ -93,10 +93,13 @@ static int lookup(const char *buf, const char *end, const char *section, const c
     return 0;
 }
 
-/* Mono copies every ByVal String argument of a Declare back after the call, reading as many
- * bytes as the string has characters: for a Japanese section name that copy ends inside a UTF-8
- * character and throws "Partial byte sequence encountered". Zero-filling the buffers once they
- * have been read keeps that copy valid; the callers never read them back. */
+/* Mono copies every ByVal String argument of a Declare back into the caller's variable after the
+ * call, reading as many bytes as the string has characters: for a Japanese section name that copy
+ * ends inside a UTF-8 character and throws "Partial byte sequence encountered". Zero-filling the
+ * section, key and default buffers once they have been read keeps that copy valid; the callers pass
+ * them from locals that are never read again. The file name is left as it is, since the caller
+ * passes its field m_strIniFileName, which the copy fills back from the buffer. (The DllImport of
+ * WritePrivateProfileString gets no such copy.) */
 static void release(char *s)
 {
     if (s)
@@ -127,7 +130,6 @@ unsigned int GetPrivateProfileString(char *section, char *key, char *def, char *
     release(section);
     release(key);
     release(def);
-    release(file);
     return chars;
 }
 
@@ -150,9 +152,5 @@ int WritePrivateProfileString(char *section, char *key, char *value, char *file)
     }
     free(buf);
     free(path);
-    release(section);
-    release(key);
-    release(value);
-    release(file);
     return ok;
 }
