@@ -691,12 +691,12 @@ Public Class BalanceTable
         'タブをグラフ表示で表示する
         TabControl.SelectedIndex = 0
 
+        '表示年月を取得する
+        dispym_set()
+
         '収支バランス表を表示する
         DispGraph()
 
-
-        '表示年月を取得する
-        dispym_set()
 
         '入力項目を初期化する
         InitialObj()
