@@ -24,7 +24,7 @@ Friend Class Answerer
     End Function
 
     Private Sub timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timer.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) Not x.IsDisposed).ToList()
             If f.Modal AndAlso f.Visible AndAlso seen.Add(f) Then
                 Dim isMessage As Boolean = f.GetType().Name = "MessageBoxForm"
                 If isMessage Then
@@ -95,7 +95,7 @@ Public MustInherit Class ProgramTest
     End Class
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) Not x.IsDisposed).ToList()
             Answers.Reply(Answerer.Press("Yes"))
             f.Close()
         Next

@@ -66,4 +66,38 @@ Public Class StartTests
         main.BalanceTableのバージョン情報ToolStripMenuItem1.PerformClick()
         Assert.Equal(New FileInfo(Application.ExecutablePath).LastWriteTime.ToString(), shown)
     End Sub
+
+    <Fact>
+    Public Sub ExitMenuAsksAndEnds()
+        Dim main = OpenMain()
+        ' Every window still listed is asked; an earlier test's may be among them.
+        Answers.Reply(Answerer.Press("Yes"), Answerer.Press("Yes"))
+        main.終了ToolStripMenuItem.PerformClick()
+        Assert.False(main.Visible)
+        Assert.DoesNotContain(main, Application.OpenForms.Cast(Of Form))
+        Assert.NotEmpty(Answers.Messages)
+        Assert.All(Answers.Messages, Sub(m) Assert.Equal("終了しますか？", m))
+    End Sub
+
+    <Fact>
+    Public Sub HelpOpensTheHelpPageWithTheDesktopsOpener()
+        Dim bin As String = Path.Combine(Path.GetTempPath(), "opener")
+        Dim log As String = Path.Combine(bin, "opened")
+        Directory.CreateDirectory(bin)
+        File.Delete(log)
+        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$PWD $*"" > " & log & vbLf)
+        Shell("chmod +x " & Path.Combine(bin, "xdg-open"), AppWinStyle.Hide, True)
+        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
+        Dim folder As String = Path.GetDirectoryName(GetType(Global.BalanceTable.BalanceTable).Assembly.Location)
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & searchPath)
+        Environment.CurrentDirectory = folder
+        Try
+            OpenMain().使い方ToolStripMenuItem1.PerformClick()
+            Answerer.WaitFor(Function() File.Exists(log) AndAlso File.ReadAllText(log).EndsWith(vbLf), 10)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", searchPath)
+        End Try
+        Assert.Equal(folder & " ./html/index.html", File.ReadAllText(log).TrimEnd())
+        Assert.True(File.Exists(Path.Combine(folder, "html", "index.html")))
+    End Sub
 End Class
