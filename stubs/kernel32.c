@@ -113,10 +113,7 @@ unsigned int GetPrivateProfileString(char *section, char *key, char *def, char *
     char *buf = read_file(file, &len);
     const char *val = def ? def : "", *vend = val + strlen(val), *ins;
     unsigned int chars = 0;
-    if (lookup(buf, buf + len, section, key, &val, &vend, &ins) == 0 && def) {
-        val = def;
-        vend = def + strlen(def);
-    }
+    lookup(buf, buf + len, section, key, &val, &vend, &ins); /* keeps the default when missing */
     if (size > 0) {
         n = (size_t)(vend - val) < size - 1 ? (size_t)(vend - val) : size - 1;
         while (n > 0 && (n < (size_t)(vend - val)) && ((unsigned char)val[n] & 0xC0) == 0x80)
