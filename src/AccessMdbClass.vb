@@ -48,13 +48,20 @@ Public Class AccessMdbClass
         End Try
     End Sub
 
-    Public Function ExecuteSql(ByVal sql As String, Optional ByVal tot As Integer = -1, Optional ByRef sqlrst As Integer = Nothing) As DataTable
+    Public Function ExecuteSql(ByVal sql As String, Optional ByVal tot As Integer = -1, Optional ByRef sqlrst As Integer = Nothing, Optional ByVal values() As Object = Nothing) As DataTable
         Dim rst As New DataTable
         Try
             ' The command joins the open transaction; when _trn is Nothing it runs on its own.
             Dim cmd As New OleDbCommand(sql, Me._con, Me._trn)
             If tot > -1 Then
                 cmd.CommandTimeout = tot
+            End If
+
+            ' values fill the sql's ? placeholders in order.
+            If Not values Is Nothing Then
+                For Each value As Object In values
+                    cmd.Parameters.AddWithValue("?", value)
+                Next
             End If
 
             Dim oda As New OleDbDataAdapter(cmd)

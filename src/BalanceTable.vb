@@ -228,6 +228,8 @@ Public Class BalanceTable
             ' Hiduke is matched as text, so the key must have exactly the zero-padded form that
             ' the PlayYear/PlayMonth/PlayDay items produce.
             myTable = access.ExecuteSql(String.Format(" SELECT Hiduke from Balancetbl WHERE Hiduke = '{0}'", work), -1, 0)
+            ' The stored row is kept, so that a change the chain check refuses can be undone.
+            Dim stored As DataTable = access.ExecuteSql("SELECT * FROM Balancetbl WHERE Hiduke = ?", -1, 0, {work})
 
             Dim recno As Integer
             Dim errstatus As Integer
@@ -311,6 +313,15 @@ Public Class BalanceTable
                 SelectedViewRow(CDate(work))
             Else
                 If Not reststatus Then
+                    ' The check deleted the row. A day that was stored before gets its stored
+                    ' row back, and the list is read again.
+                    If stored.Rows.Count > 0 Then
+                        access.Connect("", -1)
+                        access.ExecuteSql("INSERT INTO Balancetbl VALUES(?, ?, ?, ?, ?, ?, ?)", -1, 0, stored.Rows(0).ItemArray)
+                        access.Disconnect()
+                        DispDataTable("Balancetbl", 1, "", recno_bf, recno_af)
+                    End If
+
                     ' Example: previous day ended with 1500 balls and 1200 was entered as the
                     ' starting count, giving "入力した貯玉数(1200)が、前日までの貯玉数(1500)と一致しません".
                     MsgBox(String.Format("入力した貯玉数({0})が、前日までの貯玉数({1})と一致しません", recno_af, recno_bf))

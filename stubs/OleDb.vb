@@ -65,6 +65,8 @@ Namespace Global.System.Data.OleDb
             End Set
         End Property
 
+        Public ReadOnly Property Parameters As New OleDbParameterCollection(Me)
+
         Public Sub Dispose() Implements IDisposable.Dispose
             Sqlite.Dispose()
         End Sub
@@ -75,6 +77,19 @@ Namespace Global.System.Data.OleDb
             sql = Regex.Replace(sql, "DELETE\s+\*\s+FROM", "DELETE FROM", RegexOptions.IgnoreCase)
             Return Regex.Replace(sql, "\bMID\(", "SUBSTR(", RegexOptions.IgnoreCase)
         End Function
+    End Class
+
+    ' Jet's parameters fill the ? placeholders by position, whatever their names.
+    Public Class OleDbParameterCollection
+        Private ReadOnly cmd As OleDbCommand
+
+        Friend Sub New(ByVal cmd As OleDbCommand)
+            Me.cmd = cmd
+        End Sub
+
+        Public Sub AddWithValue(ByVal name As String, ByVal value As Object)
+            cmd.Sqlite.Parameters.Add(New SqliteParameter With {.Value = value})
+        End Sub
     End Class
 
     Public Class OleDbDataAdapter

@@ -73,11 +73,16 @@ Public Class DataEntryTests
         main.Regist.PerformClick()
         Assert.Equal({"2010/03/03", "10000", "15000", "1500", "2500", "0", "500"}, Listed()(1))
 
+        Enter("03日", "10000", "15000", "1000", "2500", "0", "500")
+        main.Regist.PerformClick()
+        Assert.Equal({"2010/03/03", "10000", "15000", "1500", "2500", "0", "500"}, Listed()(1))
+
         Enter("05日", "10000", "9000", "1000", "1000", "500", "500")
         main.Regist.PerformClick()
         Assert.Equal(2, Listed().Length)
         Assert.Equal({"2010年", "03月", "05日", "10000", "9000", "1000", "1000", "500", "500"}, Inputs())
         Assert.Equal({"更新を完了しました", "更新を完了しました", "更新を完了しました",
+                      "入力した貯玉数(1000)が、前日までの貯玉数(1500)と一致しません",
                       "入力した貯玉数(1000)が、前日までの貯玉数(2500)と一致しません"}, Answers.Messages)
     End Sub
 
