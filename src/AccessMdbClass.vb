@@ -124,7 +124,7 @@ Public Class AccessMdbClass
 
         Dim rtn As Boolean = True
 
-        Dim adoCat As Catalog
+        Dim adoCat As Catalog = Nothing
 
         Try
             ' Engine Type=5 creates a Jet 4.0 file, which is what the provider in Connect opens.
@@ -171,9 +171,16 @@ Public Class AccessMdbClass
             adoTbl2.Keys.Append("PrimaryKey", ADOX.KeyTypeEnum.adKeyPrimary, "No", "", "")
             adoCat.Tables.Append(adoTbl2)
 
+            ' Create leaves the catalog's connection open, and it holds the file.
+            adoCat.ActiveConnection.Close()
+
         Catch ex As Exception
             MsgBox(ex.Message)
-            ' The partial file is deleted so that the next Connect tries to create it again.
+            ' The partial file is deleted so that the next Connect tries to create it again. The
+            ' catalog's connection is closed first, as an open file cannot be deleted.
+            If Not adoCat Is Nothing AndAlso Not adoCat.ActiveConnection Is Nothing Then
+                adoCat.ActiveConnection.Close()
+            End If
             File.Delete(dbpath)
             rtn = False
         End Try

@@ -21,11 +21,15 @@ Namespace Global.ADOX
 
     Public Class Catalog
         Public ReadOnly Property Tables As New Tables
+        Public Property ActiveConnection As SqliteConnection
 
-        ' Makes the empty database file that the connection string's Data Source names.
+        ' Makes the empty database file that the connection string's Data Source names, and
+        ' leaves a connection to it open.
         Public Sub Create(ByVal connection As String)
             Tables.DbPath = System.Data.OleDb.OleDbConnection.DataSourceOf(connection)
             SqliteConnection.CreateFile(Tables.DbPath)
+            ActiveConnection = New SqliteConnection("Data Source=" & Tables.DbPath)
+            ActiveConnection.Open()
         End Sub
     End Class
 
