@@ -498,12 +498,11 @@ Public Class BalanceTable
     'ドメイン項目にオブジェクトの値が完全一致するまでインデックスを繰り返す
     Private Sub SetDomainRec(ByRef obj As DomainUpDown, ByVal val As String)
 
-        ' The last item is the fallback. For money and balls it is "-------". For the dates it is
-        ' the last day, month or year in the list.
-        obj.SelectedIndex = obj.Items.Count - 1
+        ' A value that is not in the list is shown as it is, so that registering again keeps it.
+        obj.Text = val
 
         ' Only an exact text match selects an item. With a 500 step, a stored 1250 is not in the
-        ' list and the field falls back to the last item.
+        ' list and the field shows 1250 as it is.
         For i As Integer = 0 To obj.Items.Count - 1
             If obj.Items.Item(i).ToString.Equals(val) Then
                 obj.SelectedIndex = i
