@@ -749,7 +749,7 @@ Public Class BalanceTable
             Dim slist As New SortedList
 
             '---ウィキのリンクリストを取得---
-            Dim ret As String = Web.NewFileNameGet(FindHallUrl.Text, "kisyu=p", 2)
+            Dim ret As String = Web.NewFileNameGet(CStr(Me.Invoke(New Func(Of String)(Function() FindHallUrl.Text))), "kisyu=p", 2)
             ' Links arrive tab-separated, and relative "../" links are made absolute on the
             ' p-world site.
             For Each str_line As String In ret.Split(vbTab.ToCharArray)
