@@ -11,10 +11,11 @@ Public Class LoggingSaveClass
 
     Dim fname As String = "Balance_TableTemp"
     ''' <summary>
-    ''' This is a relative name, so File.Exists and File.Move below resolve it against the current
-    ''' directory.
+    ''' The log and its rotated files lie in the executable's folder, where the listener writes,
+    ''' whatever the current directory.
     ''' </summary>
-    Dim logfile As String = String.Format("{0}.log", fname)
+    Dim logdir As String = Application.StartupPath
+    Dim logfile As String = Path.Combine(logdir, String.Format("{0}.log", fname))
     Public logb As New System.Text.StringBuilder()
     Public Sub LogHead(ByVal Zumenfile As String, ByVal Partsfile As String)
         logb.AppendFormat("********** {0} 変換開始 **********{1}", GetDateTime(), ControlChars.NewLine)
@@ -65,7 +66,7 @@ Public Class LoggingSaveClass
                 Dim rotateFile01 As String
                 If size > 10 Then
                     'ローテートファイルの01を削除
-                    rotateFile01 = String.Format("{0}_01.log", fname)
+                    rotateFile01 = Path.Combine(logdir, String.Format("{0}_01.log", fname))
                     If File.Exists(rotateFile01) Then
                         File.Delete(rotateFile01)
                     End If
@@ -85,8 +86,8 @@ Public Class LoggingSaveClass
                         lognumbef = lognumbef.PadLeft(2, CChar("0"))
 
                         '0pad
-                        fpath = String.Format("{0}_{1}.log", fname, lognum)
-                        fpathbef = String.Format("{0}_{1}.log", fname, lognumbef)
+                        fpath = Path.Combine(logdir, String.Format("{0}_{1}.log", fname, lognum))
+                        fpathbef = Path.Combine(logdir, String.Format("{0}_{1}.log", fname, lognumbef))
 
                         If File.Exists(fpath) Then
                             File.Move(fpath, fpathbef)
@@ -95,7 +96,7 @@ Public Class LoggingSaveClass
 
                     Next
                     fpath = logfile
-                    fpathbef = String.Format("{0}_09.log", fname)
+                    fpathbef = Path.Combine(logdir, String.Format("{0}_09.log", fname))
                     If File.Exists(fpath) Then
                         File.Move(fpath, fpathbef)
                     End If
