@@ -33,8 +33,8 @@ Partial Class BalanceOption
         Me.PlayYear = New System.Windows.Forms.DomainUpDown
         Me.MonthCalendar = New System.Windows.Forms.MonthCalendar
         Me.CalContextMenuStrip = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.今日の日付に移動ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.閉じるToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.閉じるToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.TabControl1 = New System.Windows.Forms.TabControl
         Me.TabPage1 = New System.Windows.Forms.TabPage
@@ -145,21 +145,21 @@ Partial Class BalanceOption
         '
         'CalContextMenuStrip
         '
-        Me.CalContextMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.閉じるToolStripMenuItem, Me.閉じるToolStripMenuItem1})
+        Me.CalContextMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.今日の日付に移動ToolStripMenuItem, Me.閉じるToolStripMenuItem})
         Me.CalContextMenuStrip.Name = "ContextMenuStrip"
         Me.CalContextMenuStrip.Size = New System.Drawing.Size(162, 48)
+        '
+        '今日の日付に移動ToolStripMenuItem
+        '
+        Me.今日の日付に移動ToolStripMenuItem.Name = "今日の日付に移動ToolStripMenuItem"
+        Me.今日の日付に移動ToolStripMenuItem.Size = New System.Drawing.Size(161, 22)
+        Me.今日の日付に移動ToolStripMenuItem.Text = "今日の日付に移動"
         '
         '閉じるToolStripMenuItem
         '
         Me.閉じるToolStripMenuItem.Name = "閉じるToolStripMenuItem"
         Me.閉じるToolStripMenuItem.Size = New System.Drawing.Size(161, 22)
-        Me.閉じるToolStripMenuItem.Text = "今日の日付に移動"
-        '
-        '閉じるToolStripMenuItem1
-        '
-        Me.閉じるToolStripMenuItem1.Name = "閉じるToolStripMenuItem1"
-        Me.閉じるToolStripMenuItem1.Size = New System.Drawing.Size(161, 22)
-        Me.閉じるToolStripMenuItem1.Text = "閉じる"
+        Me.閉じるToolStripMenuItem.Text = "閉じる"
         '
         'GroupBox1
         '
@@ -335,9 +335,9 @@ Partial Class BalanceOption
     Friend WithEvents Ball100chk As System.Windows.Forms.CheckBox
     Friend WithEvents OnCalender As System.Windows.Forms.Button
     Friend WithEvents CalContextMenuStrip As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents 閉じるToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 今日の日付に移動ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents MonthCalendar As System.Windows.Forms.MonthCalendar
-    Friend WithEvents 閉じるToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 閉じるToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MaxBallValue As System.Windows.Forms.DomainUpDown
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Money100chk As System.Windows.Forms.CheckBox

@@ -43,14 +43,14 @@ Public Class BalanceOption
     End Sub
 
     '右クリックメニュー　今日の日付に移動
-    Private Sub 今日の日付に移動ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 閉じるToolStripMenuItem.Click
+    Private Sub 今日の日付に移動ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 今日の日付に移動ToolStripMenuItem.Click
         ' Setting SelectionStart raises DateChanged when it differs, so the year and month boxes
         ' follow today.
         MonthCalendar.SelectionStart = Today
     End Sub
 
     '右クリックメニュー　カレンダー非表示
-    Private Sub 閉じるToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 閉じるToolStripMenuItem1.Click
+    Private Sub 閉じるToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 閉じるToolStripMenuItem.Click
         Calenclose()    'ｶﾚﾝﾀﾞｰON/OFF処理
     End Sub
 
@@ -85,16 +85,16 @@ Public Class BalanceOption
     '今年+前１年+前２年の年表示　再生成処理
     Private Sub DispYearMake()
         Dim dtwork As Date = Today
-        Dim iTYear, iBYear, iB2Year As Integer
+        Dim iB2Year, iBYear, iTYear As Integer
         ' Items are added oldest first (two years ago, last year, this year), so index 2 is always
         ' the current year, which the default in IniOptionGetRead relies on.
-        iTYear = CInt(dtwork.ToString("yyyy")) - 2
+        iB2Year = CInt(dtwork.ToString("yyyy")) - 2
         iBYear = CInt(dtwork.ToString("yyyy")) - 1
-        iB2Year = CInt(dtwork.ToString("yyyy"))
+        iTYear = CInt(dtwork.ToString("yyyy"))
         PlayYear.Items.Clear()
-        PlayYear.Items.Add(iTYear.ToString & "年")
-        PlayYear.Items.Add(iBYear.ToString & "年")
         PlayYear.Items.Add(iB2Year.ToString & "年")
+        PlayYear.Items.Add(iBYear.ToString & "年")
+        PlayYear.Items.Add(iTYear.ToString & "年")
     End Sub
 
     '保存呼び出し時のエラーチェック
