@@ -230,7 +230,6 @@ Public Class BalanceOption
         Dim iniRWClass As New iniReadWriteClass                         'Ini設定値 読込/書込 クラス
         Try
             '＊グラフ描画年月　保存処理
-            Dim iRet As Integer = 0
             Dim stYear, stMonth As String
             Dim dWork As Date
             ' For example, "YYYY年" and "03月" become "YYYY/" and "03/", and appending "01" gives
