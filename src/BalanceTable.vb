@@ -1666,7 +1666,7 @@ Public Class BalanceTable
         Dim j As Integer
 
         Dim newchart As ChartArea
-        newchart = CType(graph.ChartAreas.Item(0), ChartArea)
+        newchart = graph.ChartAreas.Item(0)
 
 
         'グラフの表示を消去する
@@ -1886,7 +1886,7 @@ Public Class BalanceTable
             interval = New LabelStyle
 
             interval.Interval = 5
-            CType(graph.ChartAreas.Item(0), ChartArea).AxisX.LabelStyle = interval
+            graph.ChartAreas.Item(0).AxisX.LabelStyle = interval
 
             newchart.AxisX.IsLabelAutoFit = False
 
@@ -1948,7 +1948,7 @@ Public Class BalanceTable
                     ' supplies 日 to 土 in their place.
                     interval.ForeColor = Color.White
 
-                    CType(graph.ChartAreas.Item(0), ChartArea).AxisX.LabelStyle = interval
+                    graph.ChartAreas.Item(0).AxisX.LabelStyle = interval
 
                     newchart.AxisX.MajorGrid.Interval = 1
                     newchart.AxisX.Title = "曜日"
@@ -1977,13 +1977,13 @@ Public Class BalanceTable
                 graph.Legends.Add(New Legend("reidai_month"))
 
 
-                CType(graph.Legends.Item(0), Legend).Position.X = 15
-                CType(graph.Legends.Item(0), Legend).Position.Y = 6
-                CType(graph.Legends.Item(0), Legend).Position.Height = 8
-                CType(graph.Legends.Item(0), Legend).Position.Width = 75
+                graph.Legends.Item(0).Position.X = 15
+                graph.Legends.Item(0).Position.Y = 6
+                graph.Legends.Item(0).Position.Height = 8
+                graph.Legends.Item(0).Position.Width = 75
 
                 'シリーズに引き出し線名を表示する
-                CType(graph.Legends.Item(0), Legend).Position.Width = 75
+                graph.Legends.Item(0).Position.Width = 75
 
                 Dim m As Integer = 1
                 For Each chr_series As Series In graph.Series
@@ -1992,10 +1992,10 @@ Public Class BalanceTable
                     m = m + 1
                 Next
 
-                CType(graph.ChartAreas.Item(0), ChartArea).Position.X = 0
-                CType(graph.ChartAreas.Item(0), ChartArea).Position.Y = 12
-                CType(graph.ChartAreas.Item(0), ChartArea).Position.Height = 88
-                CType(graph.ChartAreas.Item(0), ChartArea).Position.Width = 95
+                graph.ChartAreas.Item(0).Position.X = 0
+                graph.ChartAreas.Item(0).Position.Y = 12
+                graph.ChartAreas.Item(0).Position.Height = 88
+                graph.ChartAreas.Item(0).Position.Width = 95
 
             End If
 
