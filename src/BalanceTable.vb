@@ -2347,16 +2347,16 @@ Public Class BalanceTable
             ' Input is disabled while a summary is shown, because the summary columns do not match
             ' the input fields.
             TabControl.SelectedIndex = 1
-            InputFormNotEnable(False)
+            InputFormEnable(False)
 
 
         Else
-            InputFormNotEnable(True)
+            InputFormEnable(True)
         End If
 
     End Sub
 
-    Private Sub InputFormNotEnable(ByVal fenable As Boolean)
+    Private Sub InputFormEnable(ByVal fenable As Boolean)
         PlayYear.Enabled = fenable
         PlayMonth.Enabled = fenable
         PlayDay.Enabled = fenable
