@@ -1786,23 +1786,22 @@ Public Class BalanceTable
 
                     For i = 0 To row_tmp1.ItemArray.Count - 1
 
-                        Dim mtmp As Integer
-                        Dim rtmp1 As Integer
-                        Dim rtmp2 As Integer
-                        Dim btmp1 As Integer
-                        Dim btmp2 As Integer
-                        Dim btmp3 As Integer
+                        Dim money_bf As Integer
+                        Dim money_af As Integer
+                        Dim ball1_bf As Integer
+                        Dim ball1_af As Integer
+                        Dim ball2_bf As Integer
+                        Dim ball2_af As Integer
                         ' Item order is 0 Hiduke, 1 BeforeMoney, 2 AfterMoney, 3 BeforeBall1, 4
-                        ' AfterBall1, 5 BeforeBall2, 6 AfterBall2. The variable names do not
-                        ' follow that order.
-                        mtmp = row_tmp1.ItemArray(1)
+                        ' AfterBall1, 5 BeforeBall2, 6 AfterBall2.
+                        money_bf = row_tmp1.ItemArray(1)
 
-                        rtmp1 = row_tmp1.ItemArray(2)
-                        rtmp2 = row_tmp1.ItemArray(3)
+                        money_af = row_tmp1.ItemArray(2)
+                        ball1_bf = row_tmp1.ItemArray(3)
 
-                        btmp1 = row_tmp1.ItemArray(4)
-                        btmp2 = row_tmp1.ItemArray(5)
-                        btmp3 = row_tmp1.ItemArray(6)
+                        ball1_af = row_tmp1.ItemArray(4)
+                        ball2_bf = row_tmp1.ItemArray(5)
+                        ball2_af = row_tmp1.ItemArray(6)
 
                         '収支金額、前貯玉1、2但し1000ｔ又は500pから遡りになっている
 
@@ -1812,24 +1811,24 @@ Public Class BalanceTable
                         If type = 1 Then
                             row_tmp("x") = CDbl(idx)
                             ' Example: 10000 before and 13500 after gives 3500.
-                            row_tmp("y1") = rtmp1 - mtmp
+                            row_tmp("y1") = money_af - money_bf
 
                         ElseIf type = 2 Then
                             row_tmp("x") = CDbl(idx)
                             ' Per card after minus before. For example, card 1 going from 1500 to
                             ' 2300 gives 800.
-                            row_tmp("y1") = btmp1 - rtmp2
-                            row_tmp("y2") = btmp3 - btmp2
+                            row_tmp("y1") = ball1_af - ball1_bf
+                            row_tmp("y2") = ball2_af - ball2_bf
 
                         ElseIf type = 12 AndAlso nenkan.Equals("hiduke") Then
                             row_tmp("x") = CDbl(idx)
-                            row_tmp("y" + getid.ToString) = rtmp1 - mtmp
+                            row_tmp("y" + getid.ToString) = money_af - money_bf
                             'グラフ
                         ElseIf type = 12 AndAlso nenkan.Equals("youbi") Then
                             ' DayOfWeek puts Sunday at 0, so x runs from 1 (日) to 7 (土), matching
                             ' YoubiLabel and Day2Youbi.
                             row_tmp("x") = CInt(wrtime.DayOfWeek) + 1
-                            row_tmp("y" + getid.ToString) = rtmp1 - mtmp
+                            row_tmp("y" + getid.ToString) = money_af - money_bf
                             'グラフ表示(年間)の曜日毎の処理
                         End If
 
