@@ -357,7 +357,6 @@ Public Class BalanceTable
 
         '利用変数宣言
         Dim work As String = ""
-        Dim set_values As String = ""
 
         '日付文字列の組み立て
         work = str2dateformat(PlayYear.Text, PlayMonth.Text, PlayDay.Text)
@@ -1638,15 +1637,9 @@ Public Class BalanceTable
     ''　表シリーズ追加処理
     ''****************************************************************
     Private Sub add_series(ByRef graph As Chart, ByVal linename As String)
-        Dim sname As String
-        sname = linename
+        graph.Series.Add(New Series(linename))
 
-        Dim newName As Series
-        newName = New Series(sname)
-
-        graph.Series.Add(newName)
-
-        graph.Series(sname).ChartType = SeriesChartType.Point
+        graph.Series(linename).ChartType = SeriesChartType.Point
 
     End Sub
 
@@ -1743,20 +1736,11 @@ Public Class BalanceTable
         access.Disconnect()
 
 
-        Dim idstr As String = ""
-
         ' With no rows for the period the series stay empty, DataSource is not set, and the axis
         ' and title settings remain as before.
         If myTable.Rows.Count > 0 Then
             '該当データがあれば
             'xにはExecuteで返ってきた日付を設定するものとする
-
-
-            Dim nowid_str As String
-            nowid_str = tmonth.ToString("yyyy/MM")
-
-            'yに設定する類別値を設定する
-            Dim id_str As String = ""
 
 
             Dim nowid As String
@@ -1768,8 +1752,6 @@ Public Class BalanceTable
             Dim getid As Integer = 0
 
             For Each row_tmp1 As DataRow In myTable.Rows
-
-                id_str = ""
 
                 'xに商品ID、yにレコードの枝番を設定する
                 If row_tmp1.ItemArray.Count = 7 Then

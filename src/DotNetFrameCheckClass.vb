@@ -13,7 +13,6 @@ Public Class DotNetFrameCheckClass
 
         RegPath = "SOFTWARE\Microsoft\.NETFramework"
         WinKey = "InstallRoot"
-        Dim flg As Boolean = False
 
         Dim rk As RegistryKey
 
