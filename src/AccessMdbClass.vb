@@ -76,8 +76,7 @@ Public Class AccessMdbClass
             ' Errors are not rethrown: the caller gets an empty or partly filled table, and sqlrst
             ' becomes -1. Success never resets sqlrst, so callers must set it before the call.
             Err.errMsg("E11", "ADD", ex.Message)
-            Dim errFlg As Integer = -1
-            sqlrst = errFlg
+            sqlrst = -1
 
         End Try
 
@@ -146,7 +145,7 @@ Public Class AccessMdbClass
             adoTbl.Columns.Append("BeforeBall2", DataTypeEnum.adVarWChar, 10)
             adoTbl.Columns.Append("AfterBall2", DataTypeEnum.adVarWChar, 10)
 
-            DirectCast(adoTbl.Columns.Item("Hiduke"), ADOX._Column).Attributes = ADOX.ColumnAttributesEnum.adColFixed
+            adoTbl.Columns.Item("Hiduke").Attributes = ADOX.ColumnAttributesEnum.adColFixed
 
             ' Hiduke is the key, so there is one Balancetbl row per Hiduke value, and a duplicate
             ' insert ends up as sqlrst = -1.
@@ -166,7 +165,7 @@ Public Class AccessMdbClass
             adoTbl2.Columns.Append("keizokuritu", DataTypeEnum.adVarWChar, 50)
 
 
-            DirectCast(adoTbl2.Columns.Item("No"), ADOX._Column).Attributes = ADOX.ColumnAttributesEnum.adColFixed
+            adoTbl2.Columns.Item("No").Attributes = ADOX.ColumnAttributesEnum.adColFixed
 
             adoTbl2.Keys.Append("PrimaryKey", ADOX.KeyTypeEnum.adKeyPrimary, "No", "", "")
             adoCat.Tables.Append(adoTbl2)

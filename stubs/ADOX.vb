@@ -39,7 +39,7 @@ Namespace Global.ADOX
         ' Creates the table in the database file with its columns and primary key.
         Public Sub Append(ByVal tbl As Table)
             Dim defs As New List(Of String)
-            For Each col As _Column In tbl.Columns.Items
+            For Each col As Column In tbl.Columns.Items
                 defs.Add(String.Format("[{0}] {1}", col.Name, If(col.Type = DataTypeEnum.adInteger, "INT", "TEXT")))
             Next
             For Each key As String In tbl.Keys.Columns
@@ -60,20 +60,20 @@ Namespace Global.ADOX
         Public ReadOnly Property Keys As New Keys
     End Class
 
-    Public Class _Column
+    Public Class Column
         Public Property Name As String
         Public Property Type As DataTypeEnum
         Public Property Attributes As ColumnAttributesEnum
     End Class
 
     Public Class Columns
-        Friend ReadOnly Items As New List(Of _Column)
+        Friend ReadOnly Items As New List(Of Column)
 
         Public Sub Append(ByVal name As String, ByVal type As DataTypeEnum, ByVal size As Integer)
-            Items.Add(New _Column With {.Name = name, .Type = type})
+            Items.Add(New Column With {.Name = name, .Type = type})
         End Sub
 
-        Public Function Item(ByVal name As String) As _Column
+        Public Function Item(ByVal name As String) As Column
             Return Items.Find(Function(c) c.Name = name)
         End Function
     End Class
