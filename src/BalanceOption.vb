@@ -15,7 +15,7 @@ Public Class BalanceOption
 
     'ｶﾚﾝﾀﾞｰON/OFF処理
     Private Sub OnCalender_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OnCalender.Click
-        Calenclose()    'ｶﾚﾝﾀﾞｰON/OFF処理
+        CalenOpenClose()    'ｶﾚﾝﾀﾞｰON/OFF処理
     End Sub
 
     '選択月変更処理
@@ -30,7 +30,7 @@ Public Class BalanceOption
     End Sub
 
     'カレンダー処理
-    Private Sub Calenclose()
+    Private Sub CalenOpenClose()
         If MonthCalendar.Visible = True Then
             MonthCalendar.Visible = False                   'カレンダー非表示設定
             OnCalender.Text = "ｶﾚﾝﾀﾞｰ表示"                 'ボタン表示のチェンジ
@@ -51,7 +51,7 @@ Public Class BalanceOption
 
     '右クリックメニュー　カレンダー非表示
     Private Sub 閉じるToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 閉じるToolStripMenuItem.Click
-        Calenclose()    'ｶﾚﾝﾀﾞｰON/OFF処理
+        CalenOpenClose()    'ｶﾚﾝﾀﾞｰON/OFF処理
     End Sub
 
     '保存せずに閉じるボタン押下
