@@ -119,25 +119,22 @@ Public Class ErrMsgClass
         ' A type other than I, E or W shows nothing.
         If type.Equals("I") Then
             midashi = "情報"
-            Dim results As System.Windows.Forms.DialogResult = _
-                MessageBox.Show(str, midashi, _
-                                MessageBoxButtons.OK, _
-                                MessageBoxIcon.Information, _
-                                MessageBoxDefaultButton.Button1)
+            MessageBox.Show(str, midashi, _
+                            MessageBoxButtons.OK, _
+                            MessageBoxIcon.Information, _
+                            MessageBoxDefaultButton.Button1)
         ElseIf type.Equals("E") Then
             midashi = "エラー"
-            Dim results As System.Windows.Forms.DialogResult = _
-                MessageBox.Show(str, midashi, _
-                                MessageBoxButtons.OK, _
-                                MessageBoxIcon.Error, _
-                                MessageBoxDefaultButton.Button1)
+            MessageBox.Show(str, midashi, _
+                            MessageBoxButtons.OK, _
+                            MessageBoxIcon.Error, _
+                            MessageBoxDefaultButton.Button1)
         ElseIf type.Equals("W") Then
             midashi = "警告"
-            Dim results As System.Windows.Forms.DialogResult = _
-                MessageBox.Show(str, midashi, _
-                                MessageBoxButtons.OK, _
-                                MessageBoxIcon.Warning, _
-                                MessageBoxDefaultButton.Button1)
+            MessageBox.Show(str, midashi, _
+                            MessageBoxButtons.OK, _
+                            MessageBoxIcon.Warning, _
+                            MessageBoxDefaultButton.Button1)
         End If
     End Sub
 

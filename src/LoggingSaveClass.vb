@@ -79,11 +79,11 @@ Public Class LoggingSaveClass
                     For num As Integer = 2 To 9
                         lognum = num.ToString
 
-                        lognum = lognum.PadLeft(2, CChar("0"))
+                        lognum = lognum.PadLeft(2, "0"c)
 
                         lognumbef = (num - 1).ToString
 
-                        lognumbef = lognumbef.PadLeft(2, CChar("0"))
+                        lognumbef = lognumbef.PadLeft(2, "0"c)
 
                         '0pad
                         fpath = Path.Combine(logdir, String.Format("{0}_{1}.log", fname, lognum))

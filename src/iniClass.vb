@@ -49,11 +49,10 @@ Public Class IniClass
 
     Public Function GetIniString(ByVal lpszSection As String, _
         ByVal lpszEntry As String, Optional ByVal lpszDefault As String = Nothing) As String
-        Dim nRet As UInt32
         Dim strWRet As New StringBuilder(BUFF_LEN)
         ' A missing file, section or key yields lpszDefault, and a Nothing default yields an empty
         ' string.
-        nRet = GetPrivateProfileString(lpszSection, lpszEntry, lpszDefault, strWRet, _
+        GetPrivateProfileString(lpszSection, lpszEntry, lpszDefault, strWRet, _
         Convert.ToUInt32(strWRet.Capacity), m_strIniFileName)
 
         Return strWRet.ToString() 'String
