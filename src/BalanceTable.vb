@@ -319,7 +319,7 @@ Public Class BalanceTable
                         access.Connect("", -1)
                         access.ExecuteSql("INSERT INTO Balancetbl VALUES(?, ?, ?, ?, ?, ?, ?)", -1, 0, stored.Rows(0).ItemArray)
                         access.Disconnect()
-                        DispDataTable("Balancetbl", 1, "", recno_bf, recno_af)
+                        DispDataTable("Balancetbl", 1)
                     End If
 
                     ' Example: previous day ended with 1500 balls and 1200 was entered as the
